@@ -1,3 +1,4 @@
+Imports System.Collections.Specialized
 Imports System.Reflection
 Imports GallaTor.Progs.CBUpdate
 
@@ -52,6 +53,56 @@ Public NotInheritable Class PrincipalTests
     <Fact>
     Public Sub Main_SansCfg_AnnonceAucuneMiseAJour()
         Assert.Equal({"Mise à Jour", "Aucune mise à jour disponible"}, FermerLaBoite(AddressOf Principal.Main))
+    End Sub
+
+    <Fact>
+    Public Sub Main_CopieSupprimeEtRelanceLeProgramme()
+        Directory.CreateDirectory(Path.Combine(Me._Reference, "sous"))
+        File.WriteAllText(Path.Combine(Me._Reference, "sous", "neuf.txt"), "neuf")
+        File.WriteAllText(Path.Combine(Me._Reference, "avec espace.txt"), "nouveau")
+        File.WriteAllText(Path.Combine(Me._Reference, "CBUpdate.exe"), "reference")
+        File.WriteAllText(Path.Combine(Me._Travail, "avec espace.txt"), "ancien")
+        File.WriteAllText(Path.Combine(Me._Travail, "ancien.txt"), "ancien")
+        Directory.CreateDirectory(Path.Combine(Me._Travail, "vide"))
+        File.WriteAllText(Path.Combine(Me._Travail, "relance.sh"), "#!/bin/sh" & vbLf & "touch ""$(dirname ""$0"")/relance""" & vbLf)
+        Process.Start("chmod", "+x relance.sh").WaitForExit()
+        File.WriteAllText("CBUpdate.cfg", "/D:" & Me._Reference & " /A:relance.sh /M:\sous\neuf.txt;\avec¤espace.txt;\CBUpdate.exe /S:\ancien.txt")
+
+        Assert.Null(FermerLaBoite(AddressOf Principal.Main))
+
+        Assert.Equal("neuf", File.ReadAllText(Path.Combine(Me._Travail, "sous", "neuf.txt")))
+        Assert.Equal("nouveau", File.ReadAllText(Path.Combine(Me._Travail, "avec espace.txt")))
+        Assert.False(File.Exists(Path.Combine(Me._Travail, "CBUpdate.exe")))
+        Assert.False(File.Exists(Path.Combine(Me._Travail, "ancien.txt")))
+        Assert.False(Directory.Exists(Path.Combine(Me._Travail, "vide")))
+        Assert.False(File.Exists(Path.Combine(Me._Travail, "CBUpdate.cfg")))
+        ' The restarted program runs on its own; wait for its mark.
+        Dim limite As Date = Date.Now.AddSeconds(10)
+        Do Until File.Exists(Path.Combine(Me._Travail, "relance")) OrElse Date.Now > limite
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.True(File.Exists(Path.Combine(Me._Travail, "relance")))
+    End Sub
+
+    <Fact>
+    Public Sub Main_SansProgrammeARelancer_AnnonceLaFin()
+        ' The copied file keeps the working folder, which would be removed once empty.
+        File.WriteAllText(Path.Combine(Me._Reference, "a.txt"), "a")
+        File.WriteAllText("CBUpdate.cfg", "/D:" & Me._Reference & " /A:absent.exe /M:\a.txt")
+
+        Assert.Equal({"Mise à jour", "La mise à jour est effectuée"}, FermerLaBoite(AddressOf Principal.Main))
+    End Sub
+
+    <Fact>
+    Public Sub Annuler_FermeLaFenetreAvantLaMiseAJour()
+        File.WriteAllText(Path.Combine(Me._Reference, "a.txt"), "a")
+        Using app As New UpdateForm("absent.exe", New DirectoryInfo(Me._Reference), New StringCollection From {"\a.txt"}, New StringCollection)
+            ' The form is shown before the window manager activates it.
+            AddHandler app.VisibleChanged, Sub() app.btnAnnuler.PerformClick()
+            Assert.Null(FermerLaBoite(Sub() Application.Run(app)))
+        End Using
+
+        Assert.False(File.Exists(Path.Combine(Me._Travail, "a.txt")))
     End Sub
 
 End Class

@@ -85,7 +85,7 @@ Friend NotInheritable Class UpdateForm
         ' match is case-sensitive.
         If fileName = "\CBUpdate.exe" Then Return
 
-        lblAvancementGlobal.Text = FormatString(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MajFichier_Global, Me._CurFile, Me._Total)
+        lblAvancementGlobal.Text = FormatString(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MajFichier_Global, Me._ProgExe, Me._CurFile, Me._Total)
         pgrAvancementGlobal.Value = Me._CurFile
         pgrAvancementFichier.Value = 0
 
