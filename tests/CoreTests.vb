@@ -20,9 +20,9 @@ Public Class CoreTests
     End Sub
 
     <Fact>
-    Public Sub BuildDate_RefuseUneValeurTropCourteOuUnMoisIllisible()
-        Assert.Throws(Of ArgumentOutOfRangeException)(Function() New AssemblyBuildDateAttribute("2026121809").BuildDate)
-        Assert.Throws(Of ArgumentOutOfRangeException)(Function() New AssemblyBuildDateAttribute("2026xx18095800").BuildDate)
+    Public Sub BuildDate_CompleteUneValeurTropCourteOuUnMoisIllisible()
+        Assert.Equal(New Date(2026, 12, 18, 9, 0, 0), New AssemblyBuildDateAttribute("2026121809").BuildDate)
+        Assert.Equal(New Date(2026, 1, 18, 9, 58, 0), New AssemblyBuildDateAttribute("2026xx18095800").BuildDate)
     End Sub
 
 End Class

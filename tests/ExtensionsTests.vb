@@ -15,8 +15,8 @@ Public Class ExtensionsTests
             Assert.False(Directory.Exists(Path.Combine(racine.FullName, "parent", "vide")))
             ' A folder holding a file stays.
             Assert.True(File.Exists(Path.Combine(racine.FullName, "plein", "fichier.txt")))
-            ' A folder that had subfolders on entry stays, even once emptied.
-            Assert.True(Directory.Exists(Path.Combine(racine.FullName, "parent")))
+            ' A folder emptied of its subfolders goes too.
+            Assert.False(Directory.Exists(Path.Combine(racine.FullName, "parent")))
             Assert.True(Directory.Exists(racine.FullName))
         Finally
             racine.Delete(True)

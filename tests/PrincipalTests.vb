@@ -94,6 +94,14 @@ Public NotInheritable Class PrincipalTests
     End Sub
 
     <Fact>
+    Public Sub Main_FichierDeReferenceAbsent_ArreteLaMiseAJour()
+        File.WriteAllText("CBUpdate.cfg", "/D:" & Me._Reference & " /M:\absent.txt")
+
+        ' Mono writes the unhandled error and ends the program, without the box that ends an update.
+        Assert.Null(FermerLaBoite(AddressOf Principal.Main))
+    End Sub
+
+    <Fact>
     Public Sub Annuler_FermeLaFenetreAvantLaMiseAJour()
         File.WriteAllText(Path.Combine(Me._Reference, "a.txt"), "a")
         Using app As New UpdateForm("absent.exe", New DirectoryInfo(Me._Reference), New StringCollection From {"\a.txt"}, New StringCollection)

@@ -47,7 +47,8 @@ Public Module Extensions
                 Exit Do
 ContinueLoop:
             Loop
-            ' A folder that had subfolders on entry is kept by this call, even once emptied.
+            ' A folder emptied of its subfolders goes too, unless it holds files.
+            If Directory.GetDirectories(dir.FullName).Length = 0 Then Return TryRemoveEmptyDirectory(dir)
             Return False
         End If
     End Function

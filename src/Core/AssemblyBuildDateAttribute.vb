@@ -32,29 +32,29 @@ Public NotInheritable Class AssemblyBuildDateAttribute
             Dim Minute As Integer = 0
             Dim Second As Integer = 0
 
-            ' A shorter string, including the empty default, makes Substring throw
-            ' ArgumentOutOfRangeException.
-            If Not Integer.TryParse(_BuildDateTime.Substring(0, 4), Year) Then
-                Year = 0
+            ' A shorter string, including the empty default, is padded with spaces that fail to parse.
+            Dim Texte As String = _BuildDateTime.PadRight(14)
+            If Not Integer.TryParse(Texte.Substring(0, 4), Year) Then
+                Year = 1
             End If
-            If Not Integer.TryParse(_BuildDateTime.Substring(4, 2), Month) Then
-                Month = 0
+            If Not Integer.TryParse(Texte.Substring(4, 2), Month) Then
+                Month = 1
             End If
-            If Not Integer.TryParse(_BuildDateTime.Substring(6, 2), Day) Then
-                Day = 0
+            If Not Integer.TryParse(Texte.Substring(6, 2), Day) Then
+                Day = 1
             End If
-            If Not Integer.TryParse(_BuildDateTime.Substring(8, 2), Hour) Then
+            If Not Integer.TryParse(Texte.Substring(8, 2), Hour) Then
                 Hour = 0
             End If
-            If Not Integer.TryParse(_BuildDateTime.Substring(10, 2), Minute) Then
+            If Not Integer.TryParse(Texte.Substring(10, 2), Minute) Then
                 Minute = 0
             End If
-            If Not Integer.TryParse(_BuildDateTime.Substring(12, 2), Second) Then
+            If Not Integer.TryParse(Texte.Substring(12, 2), Second) Then
                 Second = 0
             End If
 
-            ' A part that fails to parse becomes 0; a zero year, month or day makes this
-            ' constructor throw.
+            ' A part that fails to parse becomes 0, or 1 for the year, month and day, which cannot be
+            ' 0; an out-of-range part, such as month 13, makes this constructor throw.
             Return New Date(Year, Month, Day, Hour, Minute, Second)
         End Get
     End Property

@@ -89,8 +89,8 @@ Friend NotInheritable Class UpdateForm
         pgrAvancementGlobal.Value = Me._CurFile
         pgrAvancementFichier.Value = 0
 
-        ' Any IOException, such as a locked file, is retried every second without limit. Other
-        ' exceptions leave the loop.
+        ' An IOException, such as a locked file, is retried every second without limit. A missing
+        ' file or folder, like any other exception, leaves the loop.
         Do
             Try
                 Select Case action
@@ -111,7 +111,7 @@ Friend NotInheritable Class UpdateForm
                         pgrAvancementFichier.Value = 1
 
                         ' A file that is already absent is not an error here.
-                        File.Delete(Me._CurrrentDir.FullName & fileName)
+                        If File.Exists(Me._CurrrentDir.FullName & fileName) Then File.Delete(Me._CurrrentDir.FullName & fileName)
                         pgrAvancementFichier.Value = 2
                     Case FileAction.NonDefini
                         Throw New InvalidOperationException(FormatString(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MajFichier_InvalidOperationException, action))
@@ -120,7 +120,7 @@ Friend NotInheritable Class UpdateForm
                 End Select
 
                 Exit Do
-            Catch ex As IOException
+            Catch ex As IOException When Not TypeOf ex Is FileNotFoundException AndAlso Not TypeOf ex Is DirectoryNotFoundException
                 Thread.Sleep(1000)
             End Try
         Loop
