@@ -19,7 +19,7 @@ Friend NotInheritable Class UpdateForm
     Private ReadOnly _FichiersASupprimer As Collections.Specialized.StringCollection
     Private _CurFile As Integer
     Private _Total As Integer
-    Private ReadOnly _CurrrentDir As DirectoryInfo
+    Private ReadOnly _CurrentDir As DirectoryInfo
     Private _Activated As Boolean
 
     Private ReadOnly _ProgExe As String
@@ -32,7 +32,7 @@ Friend NotInheritable Class UpdateForm
         Me._FichiersASupprimer = fichierASupprimer
         ' Entries are appended by concatenation, so each must start with a separator, as in
         ' "\CBUpdate.exe".
-        Me._CurrrentDir = New DirectoryInfo(Directory.GetCurrentDirectory())
+        Me._CurrentDir = New DirectoryInfo(Directory.GetCurrentDirectory())
     End Sub
 
     Private Sub fUpdate_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
@@ -62,9 +62,9 @@ Friend NotInheritable Class UpdateForm
         Next
 
         ' Suppression des répertoires vides
-        Me._CurrrentDir.RemoveEmptyDirectories()
+        Me._CurrentDir.RemoveEmptyDirectories()
 
-        If String.IsNullOrEmpty(Me._ProgExe) OrElse Not File.Exists(Path.Combine(Me._CurrrentDir.FullName, Me._ProgExe)) Then
+        If String.IsNullOrEmpty(Me._ProgExe) OrElse Not File.Exists(Path.Combine(Me._CurrentDir.FullName, Me._ProgExe)) Then
             MessageBox.Show(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MiseAJour_UpdateFinished_Message, My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MiseAJour_UpdateFinished_Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             Process.Start(Me._ProgExe)
@@ -98,20 +98,20 @@ Friend NotInheritable Class UpdateForm
                         lblAvancementFichier.Text = FormatString(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MajFichier_Copie, fileName)
                         pgrAvancementFichier.Value = 1
 
-                        Dim Cible As New FileInfo(Me._CurrrentDir.FullName & fileName)
+                        Dim Cible As New FileInfo(Me._CurrentDir.FullName & fileName)
                         ' File.Copy does not create missing folders.
                         If Not Cible.Directory.Exists Then
                             Directory.CreateDirectory(Cible.Directory.FullName)
                         End If
 
-                        File.Copy(Me._ReferenceDir.FullName & fileName, Me._CurrrentDir.FullName & fileName, True)
+                        File.Copy(Me._ReferenceDir.FullName & fileName, Me._CurrentDir.FullName & fileName, True)
                         pgrAvancementFichier.Value = 2
                     Case FileAction.Suppression
                         lblAvancementFichier.Text = FormatString(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MajFichier_Suppression, fileName)
                         pgrAvancementFichier.Value = 1
 
                         ' A file that is already absent is not an error here.
-                        If File.Exists(Me._CurrrentDir.FullName & fileName) Then File.Delete(Me._CurrrentDir.FullName & fileName)
+                        If File.Exists(Me._CurrentDir.FullName & fileName) Then File.Delete(Me._CurrentDir.FullName & fileName)
                         pgrAvancementFichier.Value = 2
                     Case FileAction.NonDefini
                         Throw New InvalidOperationException(FormatString(My.Resources.GallaTor_Progs_CBUpdate.fUpdate_MajFichier_InvalidOperationException, action))
