@@ -24,11 +24,9 @@ Public Module Extensions
     Private Function TryRemoveEmptyDirectory(dir As System.IO.DirectoryInfo) As Boolean
         ' A folder that no longer exists counts as removed.
         If Not Directory.Exists(dir.FullName) Then Return True
-        Dim count As Integer
         Dim subdirs As String()
         subdirs = Directory.GetDirectories(dir.FullName)
-        count = subdirs.Length
-        If count = 0 Then
+        If subdirs.Length = 0 Then
             If Directory.GetFiles(dir.FullName, "*.*", SearchOption.TopDirectoryOnly).Length = 0 Then
                 Directory.Delete(dir.FullName)
                 Return True
