@@ -46,7 +46,7 @@ Public Module Extensions
 ContinueLoop:
             Loop
             ' A folder emptied of its subfolders goes too, unless it holds files.
-            If Directory.GetDirectories(dir.FullName).Length = 0 Then Return TryRemoveEmptyDirectory(dir)
+            If subdirs.Length = 0 Then Return TryRemoveEmptyDirectory(dir)
             Return False
         End If
     End Function
